@@ -1,5 +1,5 @@
 Imports System.IO
-Partial Class _Default
+Partial Public Class _Default
     Inherits System.Web.UI.Page
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
