@@ -37,8 +37,8 @@ Partial Public Class _Default
                 Response.Write("<li><span></span><a href=""/UserAuthentication/?action=logout"">注销</a></li>")
             Else
                 Response.Write("<li><span></span><a href=""/UserAuthentication/?redir=../"">特权登陆</a></li>")
-                username.Value = ""
-                userpass.Value = ""
+                Response.Cookies(username.Name).Expires = Now.AddDays(-1)
+                Response.Cookies(userpass.Name).Expires = Now.AddDays(-1)
             End If
         End If
     End Sub
